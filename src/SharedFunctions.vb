@@ -3,10 +3,9 @@ Public Class SharedFunctions
     Public Shared Function RoundToHalf(ByVal dblValue As Double) As Double
 
         Dim dblSubstraction As Double
-        ' CInt rounds to the nearest whole number, halves to even (2.5 gives 2), so the difference
-        ' below lies between -0.5 and 0.5. Values beyond the Integer range throw
-        ' OverflowException.
-        Dim iValue As Integer = CInt(dblValue)
+        ' Math.Floor takes the whole number at or below the value, so the difference below lies
+        ' between 0 and 1. Values beyond the Integer range throw OverflowException.
+        Dim iValue As Integer = CInt(Math.Floor(dblValue))
 
         dblSubstraction = dblValue - iValue
 
@@ -14,7 +13,7 @@ Public Class SharedFunctions
         If dblSubstraction < 0.25 Then
             Return iValue
         ElseIf dblSubstraction > 0.75 Then
-            Return iValue
+            Return iValue + 1
         Else
             Return iValue + 0.5
         End If
