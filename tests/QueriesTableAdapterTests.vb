@@ -22,16 +22,16 @@ Public Class QueriesTableAdapterTests
         Dim purpose As New String("x"c, 9000)
         Dim first As Object = SaveApplication("Ann", purpose)
         Dim second As Object = SaveApplication("Bob", "short")
-        Assert.Equal(CInt(first) + 1, second)
+        Assert.Equal(Of Object)(CInt(first) + 1, second)
 
         Dim row = Server.Applications(CInt(first) - 1)
-        Assert.Equal("Ann", row("@Forename"))
-        Assert.Equal("", row("@Surname"))
+        Assert.Equal(Of Object)("Ann", row("@Forename"))
+        Assert.Equal(Of Object)("", row("@Surname"))
         Assert.Null(row("@JobTitle"))
-        Assert.Equal(New Date(2026, 3, 1, 14, 30, 0), row("@ApplicationDate"))
-        Assert.Equal(1234.5678D, row("@GrantAmount"))
-        Assert.Equal(True, row("@BeneficiaryAnonymous"))
-        Assert.Equal(purpose, row("@ApplicationPurpose"))
+        Assert.Equal(Of Object)(New Date(2026, 3, 1, 14, 30, 0), row("@ApplicationDate"))
+        Assert.Equal(Of Object)(1234.5678D, row("@GrantAmount"))
+        Assert.Equal(Of Object)(True, row("@BeneficiaryAnonymous"))
+        Assert.Equal(Of Object)(purpose, row("@ApplicationPurpose"))
     End Sub
 
     <Fact>
@@ -42,7 +42,7 @@ Public Class QueriesTableAdapterTests
         Assert.Equal(1, New QueriesTableAdapter().InsertAttachment(id, "Quote", "pdf", "quote.pdf", "20000", data))
 
         Dim row = Server.Attachments.Last()
-        Assert.Equal(id, row("@ApplicationID"))
+        Assert.Equal(Of Object)(id, row("@ApplicationID"))
         Assert.Equal(data, CType(row("@FileData"), Byte()))
     End Sub
 

@@ -122,9 +122,7 @@ Public Class FoundationDbServer
         ack.Write(New Byte() {&H74, 0, 0, &H4})
         ack.Write(BVarChar("FoundationDb"))
         ack.Write(New Byte() {16, 0, 0, 0})
-        tokens.Write(CByte(&HAD))
-        tokens.Write(CUShort(ack.Length))
-        tokens.Write(ack.ToArray())
+        tokens.LengthToken(&HAD, ack)
         tokens.Write(Done(&HFD, 0, 0, 0))
         Return tokens.ToArray()
     End Function
@@ -240,7 +238,12 @@ Public Class FoundationDbServer
             body.Write(BVarChar("FoundationDb"))
             body.Write(BVarChar(procedure))
             body.Write(1)
-            Write(CByte(&HAA))
+            LengthToken(&HAA, body)
+        End Sub
+
+        ' A token whose body is preceded by its length in bytes.
+        Public Sub LengthToken(ByVal token As Byte, ByVal body As TdsWriter)
+            Write(token)
             Write(CUShort(body.Length))
             Write(body.ToArray())
         End Sub
@@ -267,39 +270,31 @@ Public Class FoundationDbServer
             Return Encoding.Unicode.GetString(ReadBytes(2 * characters))
         End Function
 
-        ' One RPC parameter's TYPE_INFO and value; Nothing for NULL.
+        ' One RPC parameter's TYPE_INFO and value, as SqlClient sends the adapter's Int, DateTime,
+        ' Money, Bit, VarChar, Text and Image parameters; Nothing for NULL.
         Public Function ReadValue() As Object
             Dim type As Byte = ReadByte()
             Select Case type
                 Case &H26, &H68, &H6E, &H6F
                     Skip(1)
-                    Dim length As Byte = ReadByte()
-                    If length = 0 Then Return Nothing
+                    If ReadByte() = 0 Then Return Nothing
                     Select Case type
                         Case &H26
-                            Return If(length = 8, ReadInt64(), If(length = 4, ReadInt32(), If(length = 2, CInt(ReadInt16()), CInt(ReadByte()))))
+                            Return ReadInt32()
                         Case &H68
                             Return ReadByte() <> 0
                         Case &H6E
-                            If length = 4 Then Return ReadInt32() / 10000D
                             Dim high As Long = ReadInt32()
                             Return ((high << 32) Or ReadUInt32()) / 10000D
                         Case Else
-                            If length = 4 Then Return New Date(1900, 1, 1).AddDays(ReadUInt16()).AddMinutes(ReadUInt16())
                             Return New Date(1900, 1, 1).AddDays(ReadInt32()).AddMilliseconds(ReadUInt32() * 10.0 / 3)
                     End Select
-                Case &HA7, &HA5
-                    Dim maxLength As Integer = ReadUInt16()
-                    If type = &HA7 Then Skip(5)
-                    Dim data() As Byte
-                    If maxLength = &HFFFF Then
-                        data = ReadPlp()
-                    Else
-                        Dim length As Integer = ReadUInt16()
-                        data = If(length = &HFFFF, Nothing, ReadBytes(length))
-                    End If
-                    If data Is Nothing OrElse type = &HA5 Then Return data
-                    Return Ansi.GetString(data)
+                Case &HA7
+                    ' The maximum length (2 bytes) and the collation (5).
+                    Skip(7)
+                    Dim length As Integer = ReadUInt16()
+                    If length = &HFFFF Then Return Nothing
+                    Return Ansi.GetString(ReadBytes(length))
                 Case &H23, &H22
                     Skip(4)
                     If type = &H23 Then Skip(5)
@@ -310,17 +305,6 @@ Public Class FoundationDbServer
                 Case Else
                     Throw New NotSupportedException("TDS type " & type)
             End Select
-        End Function
-
-        ' PLP: total length (all ones for NULL), then chunks each with its length, ended by 0.
-        Private Function ReadPlp() As Byte()
-            If ReadInt64() = -1 Then Return Nothing
-            Dim data As New MemoryStream()
-            Do
-                Dim chunk As Integer = ReadInt32()
-                If chunk = 0 Then Return data.ToArray()
-                data.Write(ReadBytes(chunk), 0, chunk)
-            Loop
         End Function
     End Class
 
