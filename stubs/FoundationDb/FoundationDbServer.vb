@@ -222,11 +222,11 @@ Public Class FoundationDbServer
         End Function
 
         Public Sub EnvChange(ByVal type As Byte, ByVal newValue() As Byte, ByVal oldValue() As Byte)
-            Write(CByte(&HE3))
-            Write(CUShort(1 + newValue.Length + oldValue.Length))
-            Write(type)
-            Write(newValue)
-            Write(oldValue)
+            Dim body As New TdsWriter()
+            body.Write(type)
+            body.Write(newValue)
+            body.Write(oldValue)
+            LengthToken(&HE3, body)
         End Sub
 
         Public Sub [Error](ByVal number As Integer, ByVal message As String, ByVal procedure As String)
