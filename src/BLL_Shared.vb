@@ -122,9 +122,7 @@ Public Class BLL_Shared
     End Function
 
     Public Function PrepareStringForDB(ByVal inputString As String) As String
-        Dim temp1 As String
-        temp1 = Replace(inputString, "'", "''")
-        Return temp1
+        Return Replace(inputString, "'", "''")
     End Function
 
 #End Region
